@@ -787,15 +787,15 @@ Public Class Form1
 
     ''' <summary>
     ''' Deletes any rule with the same name first, so repeated starts on one port don't pile up
-    ''' duplicate rules. Shell returns without waiting for netsh, so neither command's result is
-    ''' checked here.
+    ''' duplicate rules. The delete is waited for, so it can't remove the rule added after it;
+    ''' neither command's result is checked here.
     ''' </summary>
     Private Sub OpenFirewallPort(ByVal port As Integer)
         Try
             Dim ruleName As String = "uBattery Server Port " & port
             ' Remove existing rule (should be belum ada)
             Dim removeCmd As String = "advfirewall firewall delete rule name=""" & ruleName & """"
-            Shell("netsh " & removeCmd, AppWinStyle.Hide)
+            Shell("netsh " & removeCmd, AppWinStyle.Hide, True)
 
             ' Tambah rule TCP inbound
             Dim addCmd As String = "advfirewall firewall add rule name=""" & ruleName &
