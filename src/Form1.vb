@@ -214,27 +214,28 @@ Public Class Form1
                 Try
                     ' BatteryStatus supplies the live values; entries without an InstanceName are
                     ' skipped because the static-data merge below pairs records by that name.
-                    Dim statusSearch As New ManagementObjectSearcher("ROOT\WMI",
-                    "SELECT * FROM BatteryStatus")
+                    Using statusSearch As New ManagementObjectSearcher("ROOT\WMI",
+                    "SELECT * FROM BatteryStatus"), statusResults As ManagementObjectCollection = statusSearch.Get()
 
-                    For Each b As ManagementObject In statusSearch.Get()
+                        For Each b As ManagementObject In statusResults
 
-                        If b("InstanceName") Is Nothing Then Continue For
+                            If b("InstanceName") Is Nothing Then Continue For
 
-                        Dim bt As New BatteryInfo
-                        bt.InstanceName = b("InstanceName").ToString()
-                        ' Each property is copied only when WMI returns it, so a missing value
-                        ' leaves the field at its default.
-                        If b("RemainingCapacity") IsNot Nothing Then bt.RemainingCapacity = CInt(b("RemainingCapacity"))
-                        If b("ChargeRate") IsNot Nothing Then bt.ChargeRate = CInt(b("ChargeRate"))
-                        If b("DischargeRate") IsNot Nothing Then bt.DischargeRate = CInt(b("DischargeRate"))
+                            Dim bt As New BatteryInfo
+                            bt.InstanceName = b("InstanceName").ToString()
+                            ' Each property is copied only when WMI returns it, so a missing value
+                            ' leaves the field at its default.
+                            If b("RemainingCapacity") IsNot Nothing Then bt.RemainingCapacity = CInt(b("RemainingCapacity"))
+                            If b("ChargeRate") IsNot Nothing Then bt.ChargeRate = CInt(b("ChargeRate"))
+                            If b("DischargeRate") IsNot Nothing Then bt.DischargeRate = CInt(b("DischargeRate"))
 
-                        If b("PowerOnline") IsNot Nothing Then bt.PowerOnline = CBool(b("PowerOnline"))
+                            If b("PowerOnline") IsNot Nothing Then bt.PowerOnline = CBool(b("PowerOnline"))
 
-                        If b("Voltage") IsNot Nothing Then bt.Voltage = CInt(b("Voltage"))
+                            If b("Voltage") IsNot Nothing Then bt.Voltage = CInt(b("Voltage"))
 
-                        tempList.Add(bt)
-                    Next
+                            tempList.Add(bt)
+                        Next
+                    End Using
                 Catch
                 End Try
 
@@ -244,14 +245,15 @@ Public Class Form1
                         ' Reached only when BatteryStatus gave no entries; these entries carry
                         ' just a percent and the fixed name "Battery", so static data merges into
                         ' them only if a static record has that same InstanceName.
-                        Dim winSearch As New ManagementObjectSearcher("SELECT * FROM Win32_Battery")
-                        For Each wb As ManagementObject In winSearch.Get()
-                            Dim bt As New BatteryInfo
-                            bt.InstanceName = "Battery"
-                            If wb("EstimatedChargeRemaining") IsNot Nothing _
-                        Then bt.Percent = CInt(wb("EstimatedChargeRemaining"))
-                            tempList.Add(bt)
-                        Next
+                        Using winSearch As New ManagementObjectSearcher("SELECT * FROM Win32_Battery"), winResults As ManagementObjectCollection = winSearch.Get()
+                            For Each wb As ManagementObject In winResults
+                                Dim bt As New BatteryInfo
+                                bt.InstanceName = "Battery"
+                                If wb("EstimatedChargeRemaining") IsNot Nothing _
+                            Then bt.Percent = CInt(wb("EstimatedChargeRemaining"))
+                                tempList.Add(bt)
+                            Next
+                        End Using
                     Catch
                     End Try
                 End If
@@ -260,42 +262,43 @@ Public Class Form1
                 Try
                     ' Static data is merged into the live entries whose InstanceName matches
                     ' exactly; a static record with no match changes nothing.
-                    Dim staticSearch As New ManagementObjectSearcher("ROOT\WMI",
-                    "SELECT * FROM BatteryStaticData")
+                    Using staticSearch As New ManagementObjectSearcher("ROOT\WMI",
+                    "SELECT * FROM BatteryStaticData"), staticResults As ManagementObjectCollection = staticSearch.Get()
 
-                    For Each s As ManagementObject In staticSearch.Get()
+                        For Each s As ManagementObject In staticResults
 
-                        ' A static record without InstanceName throws here, and the Catch below
-                        ' abandons the merge for all later static records in this pass.
-                        Dim key As String = s("InstanceName").ToString()
+                            ' A static record without InstanceName throws here, and the Catch below
+                            ' abandons the merge for all later static records in this pass.
+                            Dim key As String = s("InstanceName").ToString()
 
-                        For Each bt As BatteryInfo In tempList
+                            For Each bt As BatteryInfo In tempList
 
-                            If bt.InstanceName = key Then
+                                If bt.InstanceName = key Then
 
-                                If s("DeviceName") IsNot Nothing Then bt.DeviceName = s("DeviceName").ToString()
+                                    If s("DeviceName") IsNot Nothing Then bt.DeviceName = s("DeviceName").ToString()
 
-                                If s("ManufactureName") IsNot Nothing Then bt.ManufactureName = s("ManufactureName").ToString()
+                                    If s("ManufactureName") IsNot Nothing Then bt.ManufactureName = s("ManufactureName").ToString()
 
-                                If s("SerialNumber") IsNot Nothing Then bt.SerialNumber = s("SerialNumber").ToString()
+                                    If s("SerialNumber") IsNot Nothing Then bt.SerialNumber = s("SerialNumber").ToString()
 
-                                ' CUInt gives the raw chemistry code, stored in the String field
-                                ' as its decimal text; the UI pass converts it back to UInteger
-                                ' for GetChemistryFullName.
-                                If s("Chemistry") IsNot Nothing Then bt.Chemistry = CUInt(s("Chemistry"))
+                                    ' CUInt gives the raw chemistry code, stored in the String field
+                                    ' as its decimal text; the UI pass converts it back to UInteger
+                                    ' for GetChemistryFullName.
+                                    If s("Chemistry") IsNot Nothing Then bt.Chemistry = CUInt(s("Chemistry"))
 
-                                If s("DesignedCapacity") IsNot Nothing Then bt.DesignedCapacity = CInt(s("DesignedCapacity"))
+                                    If s("DesignedCapacity") IsNot Nothing Then bt.DesignedCapacity = CInt(s("DesignedCapacity"))
 
-                                If s("DefaultAlert1") IsNot Nothing Then bt.alert1 = CInt(s("DefaultAlert1"))
+                                    If s("DefaultAlert1") IsNot Nothing Then bt.alert1 = CInt(s("DefaultAlert1"))
 
-                                If s("DefaultAlert2") IsNot Nothing Then bt.alert2 = CInt(s("DefaultAlert2"))
+                                    If s("DefaultAlert2") IsNot Nothing Then bt.alert2 = CInt(s("DefaultAlert2"))
 
-                                If s("Technology") IsNot Nothing Then bt.Technology = CInt(s("Technology"))
+                                    If s("Technology") IsNot Nothing Then bt.Technology = CInt(s("Technology"))
 
-                            End If
+                                End If
 
+                            Next
                         Next
-                    Next
+                    End Using
                 Catch
                 End Try
 
@@ -304,13 +307,14 @@ Public Class Form1
                     ' Pairs Win32_Battery with tempList by enumeration position, not by name;
                     ' surplus Win32_Battery entries are ignored, and list entries past its count
                     ' keep their earlier percent or 0.
-                    Dim winSearch As New ManagementObjectSearcher("SELECT * FROM Win32_Battery")
-                    Dim idx = 0
-                    For Each w As ManagementObject In winSearch.Get()
-                        If idx >= tempList.Count Then Exit For
-                        If w("EstimatedChargeRemaining") IsNot Nothing Then tempList(idx).Percent = CInt(w("EstimatedChargeRemaining"))
-                        idx += 1
-                    Next
+                    Using winSearch As New ManagementObjectSearcher("SELECT * FROM Win32_Battery"), winResults As ManagementObjectCollection = winSearch.Get()
+                        Dim idx = 0
+                        For Each w As ManagementObject In winResults
+                            If idx >= tempList.Count Then Exit For
+                            If w("EstimatedChargeRemaining") IsNot Nothing Then tempList(idx).Percent = CInt(w("EstimatedChargeRemaining"))
+                            idx += 1
+                        Next
+                    End Using
                 Catch
                 End Try
 
@@ -325,18 +329,18 @@ Public Class Form1
                 ' Every thermal zone is read and the last one with a CurrentTemperature wins; this
                 ' single pair of values is then copied to every battery.
                 Try
-                    Dim tempSearch As New ManagementObjectSearcher("ROOT\WMI",
-                            "SELECT * FROM MsAcpi_ThermalZoneTemperature")
+                    Using tempSearch As New ManagementObjectSearcher("ROOT\WMI",
+                            "SELECT * FROM MsAcpi_ThermalZoneTemperature"), tempResults As ManagementObjectCollection = tempSearch.Get()
 
-                    For Each t As ManagementObject In tempSearch.Get()
-                        If t("CurrentTemperature") IsNot Nothing Then
-                            ' The sensor reports tenths of a kelvin: a raw 3032 gives 303.2 -
-                            ' 273.15 - 25 = 5.05 here, while the critical value subtracts 50
-                            ' instead, so a raw 3732 gives 373.2 - 273.15 - 50 = 50.05.
-                            currentTemp = (CDbl(t("CurrentTemperature")) / 10) - 273.15 - 25
-                            criticalTemp = (CDbl(t("CriticalTripPoint")) / 10) - 273.15 - 50
-                        End If
-                    Next
+                        For Each t As ManagementObject In tempResults
+                            If t("CurrentTemperature") IsNot Nothing Then
+                                ' The sensor reports tenths of a kelvin: a raw 3032 gives 303.2 -
+                                ' 273.15 = 30.05 here, and a raw 3732 gives 100.05.
+                                currentTemp = (CDbl(t("CurrentTemperature")) / 10) - 273.15
+                                criticalTemp = (CDbl(t("CriticalTripPoint")) / 10) - 273.15
+                            End If
+                        Next
+                    End Using
                 Catch
                 End Try
 
@@ -467,7 +471,7 @@ Public Class Form1
                                   ' Win32_Battery fallback entries show "Offline".
                                   If bt.PowerOnline Then
                                       lbpower.Text = "A/C POWER"
-                                      lbpower.Image = My.Resources.power_supply
+                                      If lbpower.Image Is Nothing Then lbpower.Image = My.Resources.power_supply
 
                                   Else
                                       lbpower.Text = "Offline"
@@ -511,16 +515,17 @@ Public Class Form1
             Dim reportPath As String = Path.GetTempPath() & "battery_report.html"
 
             ' Buat battery report
-            Dim p As New Process()
-            p.StartInfo.FileName = "powercfg.exe"
-            p.StartInfo.Arguments = "/batteryreport /output """ & reportPath & """"
-            p.StartInfo.UseShellExecute = False
-            p.StartInfo.CreateNoWindow = True
-            p.Start()
-            ' WaitForExit(8000) returns after the timeout even if powercfg is still running, so
-            ' the check below may find a report left at the same path by an earlier run, or none
-            ' at all.
-            p.WaitForExit(8000)
+            Using p As New Process()
+                p.StartInfo.FileName = "powercfg.exe"
+                p.StartInfo.Arguments = "/batteryreport /output """ & reportPath & """"
+                p.StartInfo.UseShellExecute = False
+                p.StartInfo.CreateNoWindow = True
+                p.Start()
+                ' WaitForExit(8000) returns after the timeout even if powercfg is still running, so
+                ' the check below may find a report left at the same path by an earlier run, or none
+                ' at all.
+                p.WaitForExit(8000)
+            End Using
 
             If Not File.Exists(reportPath) Then Exit Sub
 
@@ -639,9 +644,9 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Renders into a new bitmap on each call and assigns it to PictureBox1; calls from other
-    ''' threads are re-sent to the UI thread. At the designer size of 384 by 91 pixels, each sample
-    ''' spans 384 / 120 = 3.2 pixels.
+    ''' Renders into a new bitmap on each call and assigns it to PictureBox1, disposing the one it
+    ''' replaces; calls from other threads are re-sent to the UI thread. At the designer size of 384
+    ''' by 91 pixels, each sample spans 384 / 120 = 3.2 pixels.
     ''' </summary>
     Private Sub DrawGraph()
         If PictureBox1.InvokeRequired Then
@@ -722,7 +727,9 @@ Public Class Form1
         textBrush.Dispose()
         g.Dispose()
 
+        Dim oldImg As Image = PictureBox1.Image
         PictureBox1.Image = img
+        If oldImg IsNot Nothing Then oldImg.Dispose()
     End Sub
 
 

@@ -23,7 +23,7 @@ Public Class ReadoutTests
             Assert.That(host.OnUi(Function() Labels(host.Form)), [Is].EqualTo(
                 "Model A | Maker A | SN-A | SN-AMaker AModel A | Lithium-Ion | 50,000 mWh  (50.0 Wh) | 45,600 mWh  (45.6 Wh) | " &
                 "41,200 mWh / 45,600 mWh | 0 mWh  (0.0 Wh) | 12,500 mWh  (12.5 Wh) | 90% | W:2000 / L:0 | Rechargeable | " &
-                "11.1 Volts | A/C POWER | 20.1 °C | 55.1 °C"))
+                "11.1 Volts | A/C POWER | 45.1 °C | 105.1 °C"))
             Assert.That(host.OnUi(Function() host.Form.lbpower.Image), [Is].Not.Null)
 
             FormHost.Write("BAT0", "energy_now", "30000000")

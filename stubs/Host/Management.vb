@@ -8,6 +8,7 @@
 Namespace System.Management
 
     Public Class ManagementObjectSearcher
+        Implements IDisposable
         Private ReadOnly className As String
 
         Public Sub New(ByVal queryString As String)
@@ -19,8 +20,8 @@ Namespace System.Management
             Me.New(queryString)
         End Sub
 
-        Public Function [Get]() As List(Of ManagementObject)
-            Dim result As New List(Of ManagementObject)
+        Public Function [Get]() As ManagementObjectCollection
+            Dim result As New ManagementObjectCollection
             Select Case className
                 Case "BatteryStatus"
                     Dim online As Boolean = PowerSupply.Supplies().Any(
@@ -70,6 +71,10 @@ Namespace System.Management
             Return result
         End Function
 
+        ''' <summary>Nothing to release: the answers are read from files, not held open.</summary>
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
+
         Private Shared Function EnergyBatteries() As IEnumerable(Of String)
             Return PowerSupply.Batteries().Where(Function(d) PowerSupply.Read(d, "energy_now") IsNot Nothing)
         End Function
@@ -96,6 +101,15 @@ Namespace System.Management
             End Select
             Return BitConverter.ToUInt32(Text.Encoding.ASCII.GetBytes(code.PadRight(4).Substring(0, 4)), 0)
         End Function
+    End Class
+
+    ''' <summary>The instances a query found; like the searcher, it holds nothing to release.</summary>
+    Public Class ManagementObjectCollection
+        Inherits List(Of ManagementObject)
+        Implements IDisposable
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     ''' <summary>One WMI instance: its properties by name, Nothing for one it lacks.</summary>
