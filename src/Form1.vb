@@ -740,9 +740,7 @@ Public Class Form1
     ''' </summary>
     Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' Stop Ngrok
-        Dim ngrokPath As String = NgrokModule.ngrokExe
-
-        If File.Exists(ngrokPath) Then
+        If File.Exists(NgrokModule.ngrokExe) Then
             StopNgrok()
         End If
 
@@ -902,7 +900,7 @@ Public Class Form1
         If Integer.TryParse(txtport.Text, userPort) Then
             ' Validasi port (antara 1 - 65535)
             If userPort < 1 OrElse userPort > 65535 Then
-                Return 8080
+                Return defaultPort
             Else
                 Return userPort
             End If
