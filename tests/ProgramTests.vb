@@ -1,4 +1,4 @@
-' Jobs 1, 13 and 14: the start as the README runs it, the About box and the close.
+' The start as the README runs it, the About box and the close.
 <TestFixture>
 Public Class ProgramTests
 

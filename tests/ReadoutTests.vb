@@ -1,4 +1,4 @@
-' Jobs 2 to 6: the battery readout, its fallback, the powercfg full charge, the selector and the graph,
+' The battery readout, its fallback, the powercfg full charge, the selector and the graph,
 ' read from Form1's labels over the made-up folder of FormHost; then the rules they rest on.
 <TestFixture>
 Public Class ReadoutTests

@@ -1,4 +1,4 @@
-' Jobs 7 to 12: the web page, /jsonapi, the port setting, the links, the netsh rule and the ngrok
+' The web page, /jsonapi, the port setting, the links, the netsh rule and the ngrok
 ' forward, through the HttpListener that Form1 starts.
 <TestFixture>
 Public Class ServerTests
